@@ -157,9 +157,9 @@ Public Class Form1
                 myStream.Close()
 
                 If verbunden = True Then
-                    ' FileName from the dialog is a full path. If no "\" is found, the whole
+                    ' FileName from the dialog is a full path. If no separator is found, the whole
                     ' FileName is sent as the remote name.
-                    Dim pos As Integer = openFileDialog1.FileName.LastIndexOf("\")
+                    Dim pos As Integer = openFileDialog1.FileName.LastIndexOf(Path.DirectorySeparatorChar)
                     If pos > -1 Then
                         datei = openFileDialog1.FileName.Substring(pos + 1, openFileDialog1.FileName.Length - pos - 1)
                         'BackgroundWorker vorbereiten
@@ -299,10 +299,10 @@ Public Class Form1
             'Aufruf mit Löschen
             If args.Length = 6 Then
                 '0= Quelldatei,1= host,2= User,3=Pwd,4= Ablageverzeichnis,5=Löschbefehl
-                download(args(1), args(0), args(2), args(3), args(4))
                 ' Convert.ToInt32 throws on non-numeric text. An exception in DoWork ends the job
                 ' and is passed to RunWorkerCompleted.
                 loesch = Convert.ToInt32(args(5))
+                download(args(1), args(0), args(2), args(3), args(4))
             End If
         End If
     End Sub
