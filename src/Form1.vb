@@ -18,6 +18,7 @@ Public Class Form1
         Dim Bereich As New Rectangle(0, 0, Me.Width, Me.Height)
         Dim Verlauf As New Drawing2D.LinearGradientBrush(Bereich, Color.White, Color.LightSlateGray, Drawing2D.LinearGradientMode.ForwardDiagonal)
         e.Graphics.FillRectangle(Verlauf, Bereich)
+        Verlauf.Dispose()
     End Sub
 
     'Öffnungsfunktion für die gewählte Datei
@@ -116,6 +117,10 @@ Public Class Form1
     'Gewähle Datei im Serververzeichnis wird gelöscht
     Private Sub cmdLoeschen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdLoeschen.Click
         If verbunden = True Then
+            If ListBox1.SelectedIndex = -1 Then
+                MsgBox("Bitte erst Datei zum Löschen auswählen!")
+                Exit Sub
+            End If
             Dim pos As Integer = ListBox1.SelectedItem.ToString.LastIndexOf("Datei: ")
             If pos > -1 Then
                 ' pos + 7 skips the prefix. For "Datei: a.txt", pos is 0, and the name is the 5
@@ -274,16 +279,24 @@ Public Class Form1
             unterVerzeichnisse("")
 
         End If
-        If oeffnen = False Then
+        If e.Error IsNot Nothing Then
+            'Die Übertragung ist gescheitert: Fehler melden und nichts öffnen
+            MsgBox(e.Error.Message)
+            oeffnen = False
+        ElseIf oeffnen = False Then
             MsgBox("Übertragung erfolgreich!")
         Else
             If oeffnen = True Then
+                ' Reset first, so the next transfer shows the success message instead of opening
+                ' aktDatei again, also when no program can open this file.
+                oeffnen = False
                 Dim session As New Process
                 session.StartInfo.FileName = "C:\TEMP\" & aktDatei
-                session.Start()
-                ' Reset so the next transfer shows the success message instead of opening aktDatei
-                ' again.
-                oeffnen = False
+                Try
+                    session.Start()
+                Catch ex As Exception
+                    MsgBox("Das Öffnen der Datei ist leider nicht möglich!")
+                End Try
             End If
         End If
     End Sub
@@ -309,7 +322,10 @@ Public Class Form1
 
     'Wenn der Hintergrundprozess beendet wurde, dann das Programm schließen
     Private Sub BackgroundWorker_LiBraS_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker_LiBraS.RunWorkerCompleted
-        ' Runs whether DoWork finished normally or threw, because e.Error is not read.
+        ' Runs whether DoWork finished normally or threw; a failure is reported before closing.
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+        End If
         ftpForm.Close()
     End Sub
 End Class

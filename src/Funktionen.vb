@@ -131,31 +131,24 @@ Module Funktionen
         anfrage(adresse, WebRequestMethods.Ftp.DeleteFile, user, pwd).GetResponse().Close()
     End Sub
 
-    'Lädt die lokale Datei quelle an die volle Adresse ziel hoch
+    'Lädt die lokale Datei quelle an die volle Adresse ziel hoch; Fehler meldet RunWorkerCompleted
     Public Sub upload(ByVal quelle As String, ByVal ziel As String, ByVal user As String, ByVal pwd As String)
-        Try
-            My.Computer.Network.UploadFile(quelle, ziel, user, pwd)
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        My.Computer.Network.UploadFile(quelle, ziel, user, pwd)
     End Sub
 
     'Lädt host & pfad nach ziel (Datei oder Ordner); "/*" am Ende holt alle Dateien des Ordners
+    'Fehler meldet RunWorkerCompleted
     Public Sub download(ByVal host As String, ByVal pfad As String, ByVal user As String, ByVal pwd As String, ByVal ziel As String)
-        Try
-            If pfad.EndsWith("/*") Then
-                Dim ordner As String = host & pfad.Remove(pfad.Length - 1)
-                For Each eintrag As KeyValuePair(Of String, Boolean) In verzeichnisLesen(ordner, user, pwd)
-                    If Not eintrag.Value Then
-                        dateiHolen(ordner & eintrag.Key, eintrag.Key, user, pwd, ziel)
-                    End If
-                Next
-            Else
-                dateiHolen(host & pfad, pfad.Substring(pfad.LastIndexOf("/") + 1), user, pwd, ziel)
-            End If
-        Catch ex As Exception
-            MsgBox(ex.Message)
-        End Try
+        If pfad.EndsWith("/*") Then
+            Dim ordner As String = host & pfad.Remove(pfad.Length - 1)
+            For Each eintrag As KeyValuePair(Of String, Boolean) In verzeichnisLesen(ordner, user, pwd)
+                If Not eintrag.Value Then
+                    dateiHolen(ordner & eintrag.Key, eintrag.Key, user, pwd, ziel)
+                End If
+            Next
+        Else
+            dateiHolen(host & pfad, pfad.Substring(pfad.LastIndexOf("/") + 1), user, pwd, ziel)
+        End If
     End Sub
 
     Private Sub dateiHolen(ByVal adresse As String, ByVal name As String, ByVal user As String, ByVal pwd As String, ByVal ziel As String)

@@ -58,12 +58,13 @@ Public Class BrowsenTests
         ftpForm.cmdVerbinden.PerformClick()
         ftpForm.txtHost.Text = FtpServer.Host
         ftpForm.cmdVerbinden.PerformClick()
+        ftpForm.cmdLoeschen.PerformClick()
         ftpForm.ListBox1.SelectedItem = "Datenbanken"
         ftpForm.cmdLoeschen.PerformClick()
         ftpForm.cmdHerunterladen.PerformClick()
         Assert.That(Meldungen, [Is].EqualTo({"Es besteht keine Verbindung!", "Bitte erst Verbindung aufbauen!",
             "Um eine Verbindung herzustellen bitte die Textboxen Host und Zielverzeichnis ausfüllen!",
-            "Ordner können in dieser Version nicht gelöscht werden!", "Es handelt sich nicht um eine Datei!"}))
+            "Bitte erst Datei zum Löschen auswählen!", "Ordner können in dieser Version nicht gelöscht werden!", "Es handelt sich nicht um eine Datei!"}))
     End Sub
 
     <Test>

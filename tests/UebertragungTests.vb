@@ -25,6 +25,13 @@ Public Class UebertragungTests
         Assert.That(Meldungen, [Is].EqualTo({"Übertragung erfolgreich!"}))
         Assert.That(File.ReadAllText(ServerDatei("Datenbanken", "hoch.txt")), [Is].EqualTo("hoch"))
         File.Delete(ServerDatei("Datenbanken", "hoch.txt"))
+
+        'Ein fehlender Zielordner wird als Fehler gemeldet, nicht als Erfolg
+        ftpForm.txtZielverzeichnis.Text = "Fehlt"
+        ftpForm.cmdHochladen.PerformClick()
+        Warten(Function() Not ftpForm.lblWarten.Visible)
+        Assert.That(Meldungen.Count, [Is].EqualTo(2))
+        Assert.That(Meldungen(1), Does.Contain("550"))
     End Sub
 
     <Test>
@@ -46,8 +53,10 @@ Public Class UebertragungTests
     Public Sub DoppelklickAufDateiHoltSieNachTemp()
         ftpForm.cmdVerbinden.PerformClick()
         Doppelklick("Datei: b.txt")
-        Warten(Function() Not ftpForm.BackgroundWorker_Warten.IsBusy)
-        Assert.That(Meldungen, [Is].EqualTo({"Wollen Sie die Datei öffnen?!"}))
+        'Mono übergibt die Datei keinem Programm: das wird gemeldet, und oeffnen ist für die nächste Übertragung zurückgesetzt
+        Warten(Function() Meldungen.Count = 2)
+        Assert.That(Meldungen, [Is].EqualTo({"Wollen Sie die Datei öffnen?!", "Das Öffnen der Datei ist leider nicht möglich!"}))
+        Assert.That(oeffnen, [Is].False)
         Assert.That(File.ReadAllText("C:\TEMP\b.txt"), [Is].EqualTo("zwei"))
         'Unter Linux ist "C:\TEMP\b.txt" ein Dateiname im Arbeitsordner, neben dem Ordner "C:\TEMP"
         File.Delete("C:\TEMP\b.txt")
