@@ -33,8 +33,7 @@ Public Class Form1
                         unterVerzeichnisse(ListBox1.SelectedItem.ToString)
                     End If
                 Else
-                    Dim x As Integer = MsgBox("Wollen Sie die Datei öffnen?!", vbYesNo)
-                    If x = vbYes Then
+                    If MsgBox("Wollen Sie die Datei öffnen?!", vbYesNo) = vbYes Then
                         ' Substring(7) drops the 7-character prefix "Datei: ". For example,
                         ' "Datei: a.txt" gives "a.txt".
                         Dim datei As String = ListBox1.SelectedItem.ToString.Substring(7)
@@ -249,10 +248,9 @@ Public Class Form1
 
     'Hintergrundprozess welcher die Funktion "Bitte warten ..." darstellt
     Private Sub BackgroundWorker_Warten_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker_Warten.DoWork
-        Dim argStr As String = e.Argument.ToString
         ' Field 0 selects the job: "1" means upload, "2" means download. Any other value does
         ' nothing, but RunWorkerCompleted still runs.
-        Dim args As Array = argStr.Split(";")
+        Dim args As Array = e.Argument.ToString.Split(";")
 
         If args(0) = "1" Then
             'args(1) = txtLocalOUT.Text
@@ -303,8 +301,7 @@ Public Class Form1
 
     'Hintergrundprozess um die Funktion des LiBraS-Clients zu ermöglichen
     Private Sub BackgroundWorker_LiBraS_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker_LiBraS.DoWork
-        Dim argStr As String = e.Argument.ToString
-        Dim args As Array = argStr.Split(";")
+        Dim args As Array = e.Argument.ToString.Split(";")
         'Aufruf ohne Löschen
         If args.Length = 4 Then
             upload(args(0), args(1), args(2), args(3))

@@ -51,9 +51,7 @@ Namespace My
             Else
                 ' Only the first argument is read. Its values are separated by ';', so a value
                 ' containing ';' changes the count and shifts every later field.
-                Dim s As String = e.CommandLine.Item(0)
-
-                Dim trennen As Array = s.Split(";"c)
+                Dim trennen As Array = e.CommandLine.Item(0).Split(";"c)
 
                 If trennen.Length = 5 Then
 
