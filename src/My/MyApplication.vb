@@ -51,30 +51,30 @@ Namespace My
             Else
                 ' Only the first argument is read. Its values are separated by ';', so a value
                 ' containing ';' changes the count and shifts every later field.
-                Dim trennen As Array = e.CommandLine.Item(0).Split(";"c)
+                Dim werte As Array = e.CommandLine.Item(0).Split(";"c)
 
-                If trennen.Length = 5 Then
+                If werte.Length = 5 Then
 
                     ausblenden()
                     ftpForm.lblWarten.Visible = True
-                    verbinden(trennen(2), trennen(3), trennen(4))
+                    verbinden(werte(2), werte(3), werte(4))
                     ' Part 1 is skipped. The rest is rejoined with ';' so the worker receives it
                     ' as a single argument.
-                    ftpForm.BackgroundWorker_LiBraS.RunWorkerAsync(trennen(0) & ";" & trennen(2) & ";" & trennen(3) & ";" & trennen(4))
+                    ftpForm.BackgroundWorker_LiBraS.RunWorkerAsync(werte(0) & ";" & werte(2) & ";" & werte(3) & ";" & werte(4))
                     ftpForm.ShowDialog()
 
-                ElseIf trennen.Length = 6 Then
+                ElseIf werte.Length = 6 Then
 
-                    Dim dbPfad As String = trennen(1)
+                    Dim dbPfad As String = werte(1)
 
                     ausblenden()
                     ftpForm.lblWarten.Visible = True
-                    If trennen(1).EndsWith("/*") = True Then
-                        dbPfad = trennen(1).Remove(trennen(1).Length - 1)
+                    If werte(1).EndsWith("/*") = True Then
+                        dbPfad = werte(1).Remove(werte(1).Length - 1)
                     End If
 
-                    verbinden(trennen(0) & dbPfad, trennen(2), trennen(3))
-                    ftpForm.BackgroundWorker_LiBraS.RunWorkerAsync(trennen(1) & ";" & trennen(0) & ";" & trennen(2) & ";" & trennen(3) & ";" & trennen(4) & ";" & trennen(5))
+                    verbinden(werte(0) & dbPfad, werte(2), werte(3))
+                    ftpForm.BackgroundWorker_LiBraS.RunWorkerAsync(werte(1) & ";" & werte(0) & ";" & werte(2) & ";" & werte(3) & ";" & werte(4) & ";" & werte(5))
                     ftpForm.ShowDialog()
 
                 Else
