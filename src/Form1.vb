@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Threading
 Imports System.ComponentModel
 
 Public Class Form1
@@ -9,7 +8,6 @@ Public Class Form1
     ''' local datei.
     ''' </summary>
     Private datei As String
-    Private thread As Thread
 
     'Überschreibt die OnPaint Methode um einen Farbverlauf als Hintergrung zu erzeugen
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
